@@ -8,7 +8,7 @@ Public Class AboutForm
 
         Label2.Text = ApplicationTitle
         Label3.Text = "ＡＪＥ－８２００" & ChrW(&H3000) & VersionNumber
-        If ApplicationEnableFlag = True OrElse seismometer.RunMode <> RunModeEnum.RunNormal Then
+        If ApplicationEnableFlag = True OrElse seismometer.RunMode <> RunModeList.Ready Then
             Button2.Visible = False
             TextBox1.Visible = False
         Else

@@ -72,6 +72,18 @@ Module Module1
     Friend DelimiterData() As String = {" CR", " LF", "CRLF"}
     Friend DelimiterDataReal() As String = {ControlChars.Cr, ControlChars.Lf, ControlChars.CrLf}
 
+    Public Enum RunModeList
+        Ready = 0   '待機（会話処理中）
+        Auto        '自動発行
+        Spot        '単発発行
+    End Enum
+
+    Public Enum DelimiterList
+        CR = 0
+        LF
+        CRLF
+    End Enum
+
     ' stop bitデータ
     Friend StopBitData() As String = {"  1", " 1.5", "  2"}
 
