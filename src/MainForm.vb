@@ -147,6 +147,9 @@ Public Class MainForm
         ProcInfo.Text = "会話処理中"
         CommTimeLimit = 3
         AddHandler Timer1.Elapsed, AddressOf PreMeasureProc
+        ' Timer1 の発行もフォームのスレッドで行う。コントロールと DoEvents はフォームのスレッドだけのもので、
+        ' 発行用スレッド（MeasureProc）は表示を Invoke で渡し、受信待ちは Sleep で待つ。
+        Timer1.SynchronizingObject = Me
         AutoProcEnd()
 
     End Sub
@@ -493,7 +496,7 @@ Public Class MainForm
         ' Each step sends, then waits for the ">" prompt before the next step. CommOut clears
         ' CommInputData and the port's input buffer first, so each wait only sees the reply to the
         ' latest send. Nothing waits after "END".
-        TextBox1.AppendText(vbCrLf & RunModeString & "：" & DateData & "  " & TimeData & vbCrLf)
+        Invoke(New MethodInvoker(Sub() TextBox1.AppendText(vbCrLf & RunModeString & "：" & DateData & "  " & TimeData & vbCrLf)))
         CommOut(">")
         CommInWait(">")
         CommStringOut(PasswordCommandString)
@@ -501,7 +504,7 @@ Public Class MainForm
         CommStringOut(TestingCommandString)
         CommInWait(">")
         CommStringOut("END")
-        ProcInfo.Hide()
+        Invoke(New MethodInvoker(AddressOf ProcInfo.Hide))
 
         Select Case AutoProcLoopCounter
             Case -1
@@ -517,7 +520,7 @@ Public Class MainForm
         SingleTestStatus = 0
         If ErrorMessage <> "" Then
             If ErrorMessage <> "stop" Then
-                ErrorMessageProc(0, ErrorMessage)
+                Invoke(New MethodInvoker(Sub() ErrorMessageProc(0, ErrorMessage)))
                 ContinueFlag = False
             End If
         End If
@@ -540,7 +543,7 @@ Public Class MainForm
                 End If
                 '-----------------
                 If Not ContinueFlag Then
-                    AutoProcEnd()
+                    Invoke(New MethodInvoker(AddressOf AutoProcEnd))
                 End If
         End Select
     End Sub
@@ -631,7 +634,7 @@ Public Class MainForm
     Private Sub CommStringOut(ByRef StrData As String)
         CommOut(StrData & DelimiterCode)
     End Sub
-    Private Sub CommOut(ByRef OutputData As String)
+    Private Sub CommOut(ByVal OutputData As String)
         If ErrorMessage <> "" Then
             Exit Sub
         End If
@@ -642,7 +645,7 @@ Public Class MainForm
         ' error is recorded.
         CommTimeComp = Now.AddSeconds(CommTimeLimit)
         Do While CommPort.OutBufferCount > 0
-            Application.DoEvents()
+            If InvokeRequired Then Thread.Sleep(10) Else Application.DoEvents()
             If ErrorMessage <> "" Then
                 Exit Do
             End If
@@ -652,7 +655,7 @@ Public Class MainForm
             End If
         Loop
         If LocalEchoStatus Then
-            MonitorDisplay(OutputData)
+            Invoke(New MethodInvoker(Sub() MonitorDisplay(OutputData)))
         End If
     End Sub
     Private Sub CommInWait(ByRef WaitData As String)
@@ -663,7 +666,7 @@ Public Class MainForm
             If ErrorMessage <> "" Then
                 Exit Do
             End If
-            Application.DoEvents()
+            Thread.Sleep(10)
         Loop
     End Sub
     Private Sub SendData(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommPort.OnComm

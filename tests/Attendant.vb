@@ -57,6 +57,24 @@ Public Class Attendant
         Loop
     End Sub
 
+    ' 監視窓でキーを打つ（TextBox1 の KeyPress を起こす）。返事が届くよう 1 文字ずつ間を置く。
+    Public Sub KeyIn(ByVal Keys As String)
+        Dim OnKeyPress As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each Key As Char In Keys
+            OnUi(Sub() OnKeyPress.Invoke(Form.TextBox1, New Object() {New KeyPressEventArgs(Key)}))
+            Thread.Sleep(300)
+        Next
+    End Sub
+
+    Public Function Monitor() As String
+        Return OnUi(Function() Form.TextBox1.Text)
+    End Function
+
+    ' 自動発行の Timer1 を早める（発行はプログラム自身の Timer1 の処理を通る）
+    Public Sub HurryTimer1(ByVal Milliseconds As Integer)
+        CType(GetType(MainForm).GetField("Timer1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Form), Timers.Timer).Interval = Milliseconds
+    End Sub
+
     Public Function DialogSeen(ByVal Text As String) As Boolean
         SyncLock Messages
             Return Messages.Any(Function(M) M.Contains(Text))
