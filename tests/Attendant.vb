@@ -57,14 +57,28 @@ Public Class Attendant
         Loop
     End Sub
 
-    ' 監視窓でキーを打つ（TextBox1 の KeyPress を起こす）。返事が届くよう 1 文字ずつ間を置く。
+    ' コントロールの保護された On…（OnKeyPress など）を呼んで、そのイベントを起こす
+    Public Shared Sub Fire(ByVal Target As Control, ByVal OnEvent As String, ByVal Args As EventArgs)
+        GetType(Control).GetMethod(OnEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, New Object() {Args})
+    End Sub
+
+    ' 監視窓でキーを打つ。返事が届くよう 1 文字ずつ間を置く。
     Public Sub KeyIn(ByVal Keys As String)
-        Dim OnKeyPress As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each Key As Char In Keys
-            OnUi(Sub() OnKeyPress.Invoke(Form.TextBox1, New Object() {New KeyPressEventArgs(Key)}))
+            OnUi(Sub() Fire(Form.TextBox1, "OnKeyPress", New KeyPressEventArgs(Key)))
             Thread.Sleep(300)
         Next
     End Sub
+
+    ' 開いて見えているフォーム（ConfigForm、AboutForm）を待って返す
+    Public Function Dialog(Of T As Form)() As T
+        Dim Found As T = Nothing
+        WaitUntil(Function()
+                      Found = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(F) F.Visible)
+                      Return Found IsNot Nothing
+                  End Function)
+        Return Found
+    End Function
 
     Public Function Monitor() As String
         Return OnUi(Function() Form.TextBox1.Text)
@@ -73,6 +87,11 @@ Public Class Attendant
     ' 自動発行の Timer1 を早める（発行はプログラム自身の Timer1 の処理を通る）
     Public Sub HurryTimer1(ByVal Milliseconds As Integer)
         CType(GetType(MainForm).GetField("Timer1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Form), Timers.Timer).Interval = Milliseconds
+    End Sub
+
+    ' その文言のダイアログが出て、答え終わるまで待つ
+    Public Sub WaitAnswered(ByVal Text As String)
+        WaitUntil(Function() DialogSeen(Text) AndAlso Not Application.OpenForms.Cast(Of Form).Any(Function(F) F.Tag IsNot Nothing AndAlso F.Visible))
     End Sub
 
     Public Function DialogSeen(ByVal Text As String) As Boolean

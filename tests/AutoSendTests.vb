@@ -58,8 +58,9 @@ Public Class AutoSendTests
                     Op.Form.EndDateTime.Value = Now.AddMinutes(-5)
                 End Sub)
         Op.Post(Sub() Op.Form.AutoCommand.PerformClick())
-        Op.WaitUntil(Function() Op.DialogSeen("・終了日時が現在日時より前にあります。") AndAlso RunMode = RunModeList.Ready)
+        Op.WaitAnswered("・終了日時が現在日時より前にあります。")
         Threading.Thread.Sleep(1000)
+        Assert.Equal(RunModeList.Ready, CType(RunMode, RunModeList))
     End Sub
 
     <Fact>
@@ -97,14 +98,12 @@ Public Class AutoSendTests
         Op.OnUi(Sub() Op.Form.AutoCommand.PerformClick())
         Op.Yes = False
         Op.Post(Sub() Op.Form.AutoCommand.PerformClick())
-        Op.WaitUntil(Function() Op.DialogSeen("自動発行処理を停止しますか？"))
-        Threading.Thread.Sleep(1000)
+        Op.WaitAnswered("自動発行処理を停止しますか？")
         Assert.Equal(RunModeList.Auto, CType(RunMode, RunModeList))
         Op.Yes = True
         Op.Password = "wrong"
         Op.Post(Sub() Op.Form.AutoCommand.PerformClick())
-        Op.WaitUntil(Function() Op.DialogSeen("パスワードが一致しません！"))
-        Threading.Thread.Sleep(1000)
+        Op.WaitAnswered("パスワードが一致しません！")
         Assert.Equal(RunModeList.Auto, CType(RunMode, RunModeList))
         Op.Password = "kanri"
         Op.Post(Sub() Op.Form.AutoCommand.PerformClick())

@@ -31,8 +31,7 @@ Public Class SpotSendTests
                     Op.Form.StartDateTime.Value = Now.AddMinutes(-5)
                 End Sub)
         Op.Post(Sub() Op.Form.SpotCommand.PerformClick())
-        Op.WaitUntil(Function() Op.DialogSeen("・開始日時が現在日時より前にあります。"))
-        Threading.Thread.Sleep(1000)
+        Op.WaitAnswered("・開始日時が現在日時より前にあります。")
         Assert.Equal(RunModeList.Ready, CType(RunMode, RunModeList))
     End Sub
 
