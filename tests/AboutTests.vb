@@ -3,10 +3,7 @@ Public Class AboutTests
 
     <Fact>
     Public Sub AboutShowsTitleVersionAndTermsAndFindsTheLicenceNote()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AboutTests), NameOf(AboutShown)).AssertPassed()
+        ProgramRun.Passes(GetType(AboutTests), NameOf(AboutShown))
     End Sub
 
     Public Shared Sub AboutShown(ByVal Op As Attendant)
@@ -26,10 +23,7 @@ Public Class AboutTests
 
     <Fact>
     Public Sub MissingNoteAndAWrongUnlockCodeAreReported()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AboutTests), NameOf(ErrorsReported)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(AboutTests), NameOf(ErrorsReported))
         Assert.Equal(0, Program.Config.ProjectID)
     End Sub
 

@@ -5,10 +5,7 @@ Public Class AutoSendTests
 
     <Fact>
     Public Sub AutoSendRepeatsOnTimer1UntilTheTrialLimitOfThree()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AutoSendTests), NameOf(ThreeSendsThenTrialStop)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(AutoSendTests), NameOf(ThreeSendsThenTrialStop))
         Assert.Equal(Sequence.Concat(Sequence).Concat(Sequence), Program.Received(1))
     End Sub
 
@@ -25,10 +22,7 @@ Public Class AutoSendTests
 
     <Fact>
     Public Sub CountEndStopsAfterThatManySends()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AutoSendTests), NameOf(TwoSendsByCount)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(AutoSendTests), NameOf(TwoSendsByCount))
         Assert.Equal(Sequence.Concat(Sequence), Program.Received(1))
     End Sub
 
@@ -45,10 +39,7 @@ Public Class AutoSendTests
 
     <Fact>
     Public Sub PastEndDateIsRefusedAndNothingIsSent()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AutoSendTests), NameOf(PastEndRefused)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(AutoSendTests), NameOf(PastEndRefused))
         Assert.Empty(Program.Received(1))
     End Sub
 
@@ -65,10 +56,7 @@ Public Class AutoSendTests
 
     <Fact>
     Public Sub TrialCapsIntervalAtFiveMinutesAndMeasuringTimeAtOne()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(AutoSendTests), NameOf(LongSettingsCapped)).AssertPassed()
+        ProgramRun.Passes(GetType(AutoSendTests), NameOf(LongSettingsCapped))
     End Sub
 
     ' 試用モードの案内どおり「５分以下」「１分以下」に制限し、短い方はそのまま

@@ -90,6 +90,15 @@ Friend Class ProgramRun
         Return Me
     End Function
 
+    ' よくある形：初回と同じ設定で COM1 に計測器の代わりを置き、場面が通ることを確かめる
+    Public Shared Function Passes(ByVal TestClass As Type, ByVal Scenario As String) As ProgramRun
+        Dim Program As New ProgramRun
+        Program.Config = Defaults(1)
+        Program.Instrument(1)
+        Program.Run(TestClass, Scenario).AssertPassed()
+        Return Program
+    End Function
+
     Public Sub AssertPassed()
         Assert.True(ExitCode = 0 AndAlso Output.Contains("SCENARIO PASSED"), Output)
     End Sub

@@ -3,10 +3,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub SettingsAreSavedAndThePortReopenedWithThem()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(SettingsTests), NameOf(SettingsApplied)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SettingsTests), NameOf(SettingsApplied))
         Dim Saved As SettingForm = Program.Config
         Assert.Equal({5, 3, 1, 2, 0, 0, 9}, {Saved.SpeedNo, Saved.DataLengthNo, Saved.ParityNo, Saved.StopBitNo, Saved.DelimiterNo, Saved.HandshakingNo, Saved.MonitorFontSize})
         Assert.True(Saved.LocalEcho)
@@ -43,10 +40,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub CancelAndAdminPasswordMismatchSaveNothing()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(SettingsTests), NameOf(NothingSaved)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SettingsTests), NameOf(NothingSaved))
         Assert.Equal(9, Program.Config.SpeedNo)
         Assert.True(Program.Config.OpePassWord = "")
     End Sub
@@ -93,10 +87,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub DuringAutoSendOnlyTheFontSizeChanges()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(SettingsTests), NameOf(OnlyFontChanged)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SettingsTests), NameOf(OnlyFontChanged))
         Assert.Equal(12, Program.Config.MonitorFontSize)
         Assert.Equal(9, Program.Config.SpeedNo)
     End Sub

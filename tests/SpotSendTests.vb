@@ -3,10 +3,7 @@ Public Class SpotSendTests
 
     <Fact>
     Public Sub ImmediateSpotSendsTheSequenceAfterEachPrompt()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(SpotSendTests), NameOf(SpotIsSent)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SpotSendTests), NameOf(SpotIsSent))
         Assert.Equal(New String() {"PSW CHANGE_ME", "RUN60", "END"}, Program.Received(1))
     End Sub
 
@@ -18,10 +15,7 @@ Public Class SpotSendTests
 
     <Fact>
     Public Sub PastStartIsRefusedAndNothingIsSent()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(SpotSendTests), NameOf(PastStartRefused)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SpotSendTests), NameOf(PastStartRefused))
         Assert.Empty(Program.Received(1))
     End Sub
 

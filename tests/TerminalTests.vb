@@ -3,10 +3,7 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub TypedLineGoesToTheInstrumentAndItsReplyIsShown()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(TerminalTests), NameOf(LineIsTyped)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(TerminalTests), NameOf(LineIsTyped))
         Assert.Equal(New String() {"ver"}, Program.Received(1))
     End Sub
 
@@ -35,10 +32,7 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub PastTheLimitTheOldestTextIsDropped()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(TerminalTests), NameOf(OldTextDropped)).AssertPassed()
+        ProgramRun.Passes(GetType(TerminalTests), NameOf(OldTextDropped))
     End Sub
 
     Public Shared Sub OldTextDropped(ByVal Op As Attendant)
