@@ -115,7 +115,8 @@ Public Class ConfigForm
         ' The instrument password is trimmed. The admin password is not, and spaces are blocked at
         ' entry instead.
         ConfigurationData.CommPassWord = MIROVAN_PasswordField.Text.Trim                           '計測器操作のパスワードをメモリー上へ
-        ConfigurationData.OpePassWord = OperatorPasswordField.Text                     'システム管理者用パスワードをメモリー上へ
+        ' 確認欄が出ている（入力が認められた）ときだけ。貼り付けなどキーを通らない変更は保存しない。
+        If OperatorPasswordField1.Visible Then ConfigurationData.OpePassWord = OperatorPasswordField.Text 'システム管理者用パスワードをメモリー上へ
 
         SaveConfigFile()    '各データをファイルに上書き
 

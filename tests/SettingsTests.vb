@@ -70,6 +70,7 @@ Public Class SettingsTests
         Program.Config = Config
         Program.Instrument(1)
         Program.Run(GetType(SettingsTests), NameOf(AdminPasswordAsked)).AssertPassed()
+        Assert.Equal("kanri", Program.Config.OpePassWord)
     End Sub
 
     Public Shared Sub AdminPasswordAsked(ByVal Op As Attendant)
@@ -80,9 +81,16 @@ Public Class SettingsTests
         Op.WaitAnswered("パスワードが一致しません！")
         Assert.False(Op.OnUi(Function() Config.OperatorPasswordField1.Visible))
         Assert.True(Op.DialogSeen("パスワードが設定されています。"))
+        ' 右クリックのメニューからの貼り付けはキーを通らない。閉じても保存されない。
+        Op.OnUi(Sub()
+                    Config.OperatorPasswordField.SelectAll()
+                    Config.OperatorPasswordField.Paste("nusumi")
+                End Sub)
         Op.Password = "kanri"
         Op.Post(Sub() Config.TimeAdjustCheck.Checked = True)
         Op.WaitUntil(Function() Config.TimeAdjustData.Enabled AndAlso Config.IntervalTimeAdjustData.Enabled)
+        Op.OnUi(Sub() Config.CloseCommand.PerformClick())
+        Op.WaitUntil(Function() Not Config.Visible)
     End Sub
 
     <Fact>
