@@ -68,6 +68,7 @@ Public Class MainForm
         If ApplicationCheck.WaitOne(0, False) = False Then
             ErrorMessageProc(1, "複数の起動は出来ません！！")
             System.Windows.Forms.Application.Exit()
+            Exit Sub
         End If
         'フォームのちらつき対策
         Me.SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.DoubleBuffer, True)

@@ -15,6 +15,19 @@ Public Class Attendant
         Dim Watcher As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler Watcher.Tick, AddressOf Op.AnswerDialogs
         Watcher.Start()
+        If Args.Length = 1 Then
+            ' 先に動いている起動の代わりに、その名前の Mutex を別スレッドで持ち続ける
+            Dim Held As New ManualResetEvent(False)
+            Dim Other As New Thread(
+                Sub()
+                    Dim FirstStart As New Mutex(True, Args(0))
+                    Held.Set()
+                    Thread.Sleep(Timeout.Infinite)
+                End Sub)
+            Other.IsBackground = True
+            Other.Start()
+            Held.WaitOne()
+        End If
         Op.Form = New MainForm
         If Args.Length = 2 Then
             Dim Scenario As Reflection.MethodInfo = Type.GetType(Args(0)).GetMethod(Args(1))

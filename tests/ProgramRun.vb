@@ -67,10 +67,12 @@ Friend Class ProgramRun
         Return File.ReadAllLines(LogFile)
     End Function
 
-    ' 場面（Scenario はテストクラスの Shared Sub 名）を別プロセスで動かし、終わるのを待つ
+    ' 場面（Scenario はテストクラスの Shared Sub 名）を別プロセスで動かし、終わるのを待つ。
+    ' TestClass が無ければ Scenario は、先に動いている起動が持つ Mutex の名前。
     Public Function Run(Optional ByVal TestClass As Type = Nothing, Optional ByVal Scenario As String = "") As ProgramRun
         Dim Arguments As String = "seismometer.Tests.exe"
-        If TestClass IsNot Nothing Then Arguments &= " " & TestClass.FullName & " " & Scenario
+        If TestClass IsNot Nothing Then Arguments &= " " & TestClass.FullName
+        Arguments &= " " & Scenario
         Dim Info As New ProcessStartInfo("mono", Arguments)
         Info.WorkingDirectory = Folder
         Info.UseShellExecute = False

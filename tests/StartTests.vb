@@ -41,4 +41,16 @@ Public Class StartTests
         Assert.Equal(0, Program.ExitCode)
     End Sub
 
+    <Fact>
+    Public Sub ASecondStartReportsAndLeavesTheSettingsAlone()
+        Dim Program As New ProgramRun
+        Program.Config = ProgramRun.Defaults(2)
+        Program.Instrument(1)
+        Program.Run(Nothing, "MIROVAN-8200_QUAVONIX")
+        Assert.Contains("DIALOG: 複数の起動は出来ません！！", Program.Output)
+        Assert.DoesNotContain("Exception", Program.Output)
+        Assert.DoesNotContain("以前のポート番号がありません", Program.Output)
+        Assert.Equal(2, Program.Config.PortNumber)
+    End Sub
+
 End Class
