@@ -395,6 +395,8 @@ Public Class MainForm
             Do While SingleTestStatus <> 0
                 Application.DoEvents()
                 If Now > T Then
+                    ' 待つのはここまで。ErrorMessageProc からの AutoProcEnd も待たずに戻る。
+                    SingleTestStatus = 0
                     ErrorMessageProc(2, "処理終了を確認出来ません。")
                 End If
             Loop
@@ -492,6 +494,7 @@ Public Class MainForm
     Private Sub MeasureProc()
         Dim ContinueTime As Date
         If RunMode = RunModeList.Ready Then
+            SingleTestStatus = 0
             Exit Sub
         End If
         ' Each step sends, then waits for the ">" prompt before the next step. CommOut clears
@@ -639,9 +642,12 @@ Public Class MainForm
         If ErrorMessage <> "" Then
             Exit Sub
         End If
-        CommPort.InBufferCount = 0
-        CommInputData = ""
-        CommPort.Output = OutputData
+        ' ポートと CommInputData は SendData と同じフォームのスレッドで扱う
+        Invoke(New MethodInvoker(Sub()
+                                     CommPort.InBufferCount = 0
+                                     CommInputData = ""
+                                     CommPort.Output = OutputData
+                                 End Sub))
         ' The output buffer gets CommTimeLimit seconds (3, set in Load) to drain before a send
         ' error is recorded.
         CommTimeComp = Now.AddSeconds(CommTimeLimit)
@@ -671,15 +677,12 @@ Public Class MainForm
         Loop
     End Sub
     Private Sub SendData(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommPort.OnComm
+        ' 送信・回線状態などの知らせは ErrorMessage に触れない（停止の "stop" や先のエラーを消さない）
         Select Case CommPort.CommEvent
             Case 5
-                ErrorMessage = ""
             Case 3
-                ErrorMessage = ""
             Case 4
-                ErrorMessage = ""
             Case 7
-                ErrorMessage = ""
             Case 2
                 ' Received text is appended to CommInputData, which CommInWait scans, and it is
                 ' also shown in the monitor.
@@ -687,11 +690,8 @@ Public Class MainForm
                 CommInputData = CommInputData & CommReciveBuffer
                 MonitorDisplay(CommReciveBuffer)
             Case 6
-                ErrorMessage = ""
             Case 1
-                ErrorMessage = ""
             Case 8000
-                ErrorMessage = ""
             Case 1010
                 ' An error event stores its text in ErrorMessage, which ends the wait loops and
                 ' skips the remaining sends.
@@ -711,7 +711,6 @@ Public Class MainForm
             Case 1011
                 ErrorMessage = "　ＤＣＢ内で予期しないエラー"
             Case Else
-                ErrorMessage = ""
         End Select
     End Sub
     Private Sub ErrorMessageProc(ByVal Mode As Integer, ByVal Message As String)
