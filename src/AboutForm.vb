@@ -37,7 +37,7 @@ Public Class AboutForm
         Dim CheckFilePath As String
         CheckFilePath = AppPath & "使用許諾.rtf"
         Try
-            ' Any exception from opening the file is discarded without a message.
+            ' 開けなかったとき（関連付けが無いなど）は、その旨を出す。
             If System.IO.File.Exists(CheckFilePath) = True Then
                 Process.Start(CheckFilePath)
             Else
@@ -47,6 +47,7 @@ Public Class AboutForm
                 Exit Sub
             End If
         Catch ex As Exception
+            MessageBox.Show("ファイルを表示出来ません。" & vbCrLf & ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
