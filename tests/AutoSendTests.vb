@@ -73,12 +73,9 @@ Public Class AutoSendTests
 
     <Fact>
     Public Sub StopAsksForConfirmationAndTheAdminPassword()
-        Dim Program As New ProgramRun
         Dim Config As SettingForm = ProgramRun.Defaults(1)
         Config.OpePassWord = "kanri"
-        Program.Config = Config
-        Program.Instrument(1)
-        Program.Run(GetType(AutoSendTests), NameOf(StopConfirmed)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(AutoSendTests), NameOf(StopConfirmed), Config)
         Assert.Equal(Sequence, Program.Received(1))
     End Sub
 

@@ -3,10 +3,7 @@ Public Class ExitTests
 
     <Fact>
     Public Sub ExitSavesIntervalAndMeasuringTimeAndEnds()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(ExitTests), NameOf(ExitClicked))
+        Dim Program As ProgramRun = ProgramRun.OnCom1().Run(GetType(ExitTests), NameOf(ExitClicked))
         Assert.Equal(0, Program.ExitCode)
         Assert.DoesNotContain("SCENARIO", Program.Output)
         Assert.Equal(9, Program.Config.IntervalTimeNo)
@@ -25,10 +22,7 @@ Public Class ExitTests
 
     <Fact>
     Public Sub ExitDuringAutoSendAsksAndNoKeepsItRunning()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
-        Program.Run(GetType(ExitTests), NameOf(ExitAsked))
+        Dim Program As ProgramRun = ProgramRun.OnCom1().Run(GetType(ExitTests), NameOf(ExitAsked))
         Assert.Equal(0, Program.ExitCode)
         Assert.DoesNotContain("SCENARIO", Program.Output)
     End Sub

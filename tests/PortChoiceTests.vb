@@ -3,9 +3,7 @@ Public Class PortChoiceTests
 
     <Fact>
     Public Sub ChoosingAnotherPortReopensAndSavesIt()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
+        Dim Program As ProgramRun = ProgramRun.OnCom1()
         Program.Instrument(2)
         Program.Run(GetType(PortChoiceTests), NameOf(SecondPortIsChosen)).AssertPassed()
         Assert.Equal(2, Program.Config.PortNumber)
@@ -21,9 +19,7 @@ Public Class PortChoiceTests
 
     <Fact>
     Public Sub APortThatCannotOpenIsReportedAndTheMonitorDisabled()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(1)
-        Program.Instrument(1)
+        Dim Program As ProgramRun = ProgramRun.OnCom1()
         Program.Instrument(2)
         Program.Run(GetType(PortChoiceTests), NameOf(VanishedPortFails)).AssertPassed()
         Assert.Equal(1, Program.Config.PortNumber)

@@ -92,11 +92,17 @@ Friend Class ProgramRun
         Return Me
     End Function
 
-    ' よくある形：初回と同じ設定で COM1 に計測器の代わりを置き、場面が通ることを確かめる
-    Public Shared Function Passes(ByVal TestClass As Type, ByVal Scenario As String) As ProgramRun
+    ' よくある形：初回と同じ設定（Config を渡せばその設定）で、COM1 に計測器の代わりを置く
+    Public Shared Function OnCom1(Optional ByVal Config As SettingForm? = Nothing) As ProgramRun
         Dim Program As New ProgramRun
-        Program.Config = Defaults(1)
+        Program.Config = If(Config, Defaults(1))
         Program.Instrument(1)
+        Return Program
+    End Function
+
+    ' そのうえで場面が通ることを確かめる
+    Public Shared Function Passes(ByVal TestClass As Type, ByVal Scenario As String, Optional ByVal Config As SettingForm? = Nothing) As ProgramRun
+        Dim Program As ProgramRun = OnCom1(Config)
         Program.Run(TestClass, Scenario).AssertPassed()
         Return Program
     End Function

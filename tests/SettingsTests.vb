@@ -64,12 +64,9 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub AdminPasswordGuardsItsFieldAndTheTimeAdjustment()
-        Dim Program As New ProgramRun
         Dim Config As SettingForm = ProgramRun.Defaults(1)
         Config.OpePassWord = "kanri"
-        Program.Config = Config
-        Program.Instrument(1)
-        Program.Run(GetType(SettingsTests), NameOf(AdminPasswordAsked)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SettingsTests), NameOf(AdminPasswordAsked), Config)
         Assert.Equal("kanri", Program.Config.OpePassWord)
     End Sub
 

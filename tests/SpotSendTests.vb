@@ -31,12 +31,9 @@ Public Class SpotSendTests
 
     <Fact>
     Public Sub MinuteStartWaitsForThatMinuteAndAKeyEndsTheWait()
-        Dim Program As New ProgramRun
         Dim Config As SettingForm = ProgramRun.Defaults(1)
         Config.TimeAdjust = -3000
-        Program.Config = Config
-        Program.Instrument(1)
-        Program.Run(GetType(SpotSendTests), NameOf(MinuteWaitEndedByKey)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(SpotSendTests), NameOf(MinuteWaitEndedByKey), Config)
         Assert.Empty(Program.Received(1))
     End Sub
 

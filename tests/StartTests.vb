@@ -43,10 +43,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ASecondStartReportsAndLeavesTheSettingsAlone()
-        Dim Program As New ProgramRun
-        Program.Config = ProgramRun.Defaults(2)
-        Program.Instrument(1)
-        Program.Run(Nothing, "MIROVAN-8200_QUAVONIX")
+        Dim Program As ProgramRun = ProgramRun.OnCom1(ProgramRun.Defaults(2)).Run(Nothing, "MIROVAN-8200_QUAVONIX")
         Assert.Contains("DIALOG: 複数の起動は出来ません！！", Program.Output)
         Assert.DoesNotContain("Exception", Program.Output)
         Assert.DoesNotContain("以前のポート番号がありません", Program.Output)

@@ -15,13 +15,10 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub CrDelimiterBreaksLinesAndLocalEchoShowsWhatIsSent()
-        Dim Program As New ProgramRun
         Dim Config As SettingForm = ProgramRun.Defaults(1)
         Config.DelimiterNo = 0
         Config.LocalEcho = True
-        Program.Config = Config
-        Program.Instrument(1)
-        Program.Run(GetType(TerminalTests), NameOf(EchoedAndBroken)).AssertPassed()
+        Dim Program As ProgramRun = ProgramRun.Passes(GetType(TerminalTests), NameOf(EchoedAndBroken), Config)
         Assert.Equal(New String() {"ab"}, Program.Received(1))
     End Sub
 
