@@ -206,7 +206,7 @@ Public Class ConfigForm
     ''' Leaving the field ends edit mode. Coming back re-enters it without a prompt only if the
     ''' confirm field is already shown.
     ''' </summary>
-    Private Sub PasswordFieldLoasFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles OperatorPasswordField.LostFocus
+    Private Sub PasswordFieldLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles OperatorPasswordField.LostFocus
         '管理者パスワード入力欄のフォーカスが外れたときの処理
         PasswordEditActive = False
     End Sub

@@ -23,11 +23,11 @@ Public Class MainForm
     Private ApplicationCheck As System.Threading.Mutex
     Private Timer1 As New System.Timers.Timer
     Private StartTime As Date
-    Private EndTIme As Date
+    Private EndTime As Date
     Private AutoProcLoopCounter As Integer
     Private ContinueFlag As Boolean
     Private DateStack As Date
-    Private CommReciveBuffer As String
+    Private CommReceiveBuffer As String
     Private CommInputData As String
     Private CommPortInfo(255) As Integer
     Private CommDelimiter As String
@@ -49,7 +49,7 @@ Public Class MainForm
     Private OneTimeCommand As System.Threading.Thread
 #End Region
 #Region "ウインドウ状態を制御"
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Info As System.Diagnostics.FileVersionInfo
         Dim OpeID As String
         '▼▲--------------------------------------------
@@ -159,7 +159,7 @@ Public Class MainForm
     ''' stops its case from running.
     ''' </summary>
     Private Sub CommandProc(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EndCommand.Click, AutoCommand.Click, SpotCommand.Click, ConfigCommand.Click, AboutCommand.Click
-        Select Case sender.name
+        Select Case sender.Name
             Case "AutoCommand"
                 If RunMode = RunModeList.Auto Then
                     If ProcStopCheck() Then
@@ -182,9 +182,9 @@ Public Class MainForm
                     PreMeasureProc(Nothing, Nothing)
                 End If
             Case "ConfigCommand"
-                Dim SrvFormName As New ConfigForm
-                SrvFormName.ShowDialog()
-                SrvFormName.Dispose()
+                Dim ConfigDialog As New ConfigForm
+                ConfigDialog.ShowDialog()
+                ConfigDialog.Dispose()
                 ' The port is reopened with the new settings only when no send is running.
                 If RunMode = RunModeList.Ready Then
                     If CommPort.PortOpen Then
@@ -201,9 +201,9 @@ Public Class MainForm
                 TextBox1.Font = New System.Drawing.Font(TextBox1.Font.Name, ConfigurationData.MonitorFontSize)
                 TextBox1.Focus()
             Case "AboutCommand"
-                Dim SrvFormName As New AboutForm
-                SrvFormName.ShowDialog()
-                SrvFormName.Dispose()
+                Dim AboutDialog As New AboutForm
+                AboutDialog.ShowDialog()
+                AboutDialog.Dispose()
                 TextBox1.Focus()
             Case "EndCommand"
                 '終了処理
@@ -271,7 +271,7 @@ Public Class MainForm
         If RunMode = RunModeList.Auto Then
             Select Case EndTimeSelect.SelectedIndex
                 Case 0
-                    ' AutoProcLoopCounter is -1 for no limit, -2 to run until EndTIme, and a
+                    ' AutoProcLoopCounter is -1 for no limit, -2 to run until EndTime, and a
                     ' positive value for the number of sends left. A spot send always uses -1.
                     AutoProcLoopCounter = -1
                 Case 1
@@ -279,8 +279,8 @@ Public Class MainForm
                 Case 2
                     ' The picker text has no seconds, so ":00" is appended before parsing.
                     ' TimeAdjust shifts the end time the same way it shifts the start time.
-                    EndTIme = CType(EndDateTime.Text & ":00", Date)
-                    EndTIme = EndTIme.AddMilliseconds(ConfigurationData.TimeAdjust)
+                    EndTime = CType(EndDateTime.Text & ":00", Date)
+                    EndTime = EndTime.AddMilliseconds(ConfigurationData.TimeAdjust)
                     AutoProcLoopCounter = -2
             End Select
         Else
@@ -293,21 +293,21 @@ Public Class MainForm
             Case 1
                 StartTime = CType(StartDateTime.Text & ":00", Date)
             Case Else
-                Dim Minuite As Integer
+                Dim StartMinute As Integer
                 Dim S As Date
                 Dim H As Integer
                 ' StrConv narrows "３０ 分" to "30 分", and Val reads 30. The start is the next time
                 ' that minute comes round. At 14:35, 30 gives 15:30 and 40 gives 14:40. An equal
                 ' minute moves to the next hour. Adding the hour before formatting carries 23:50
                 ' over to the next day.
-                Minuite = CType(Val(StrConv(CType(StartTimeSelect.SelectedItem, String), VbStrConv.Narrow).Trim), Integer)
+                StartMinute = CType(Val(StrConv(CType(StartTimeSelect.SelectedItem, String), VbStrConv.Narrow).Trim), Integer)
                 S = Now()
-                If S.Minute < Minuite Then
+                If S.Minute < StartMinute Then
                     H = 0
                 Else
                     H = 1
                 End If
-                StartTime = CType(S.AddHours(H).ToString("yyyy/MM/dd HH:" & Minuite.ToString() & ":00"), Date)
+                StartTime = CType(S.AddHours(H).ToString("yyyy/MM/dd HH:" & StartMinute.ToString() & ":00"), Date)
         End Select
         StartEnd_TimeCheck()
         If ErrorMessage = "" Then
@@ -340,13 +340,13 @@ Public Class MainForm
             End If
         End If
         If AutoProcLoopCounter = -2 Then
-            If EndTIme <= Now Then
+            If EndTime <= Now Then
                 ErrorMessage = ErrorMessage & "・終了日時が現在日時より前にあります。" & vbCrLf
             End If
         End If
         If StartTimeSelect.SelectedIndex <> 0 Then
             If AutoProcLoopCounter = -2 Then
-                If StartTime > EndTIme Then
+                If StartTime > EndTime Then
                     ErrorMessage = ErrorMessage & "・終了日時が開始日時より前に設定されています。"
                 End If
             End If
@@ -363,22 +363,22 @@ Public Class MainForm
         Dim Str1 As String
         Dim Str2 As String
         Dim TimeUnit As String
-        Dim RetuenValue As Integer
+        Dim ReturnValue As Integer
         Dim StrAnalysis As String()
 
         Str1 = StrConv(TimeStr, vbNarrow, 0).Trim
         StrAnalysis = Str1.Split(New Char() {" "c})
         TimeUnit = StrAnalysis(1).Trim.ToUpper
         If TimeUnit = "時間" OrElse TimeUnit = "時" OrElse TimeUnit = "H" OrElse TimeUnit = "HOUR" Then
-            RetuenValue = 3600
+            ReturnValue = 3600
         ElseIf TimeUnit = "分" OrElse TimeUnit = "M" OrElse TimeUnit = "MIN" Then
-            RetuenValue = 60
+            ReturnValue = 60
         ElseIf TimeUnit = "秒" OrElse TimeUnit = "S" OrElse TimeUnit = "SEC" Then
-            RetuenValue = 1
+            ReturnValue = 1
         Else
-            RetuenValue = 1
+            ReturnValue = 1
         End If
-        Return (CType(StrAnalysis(0), Integer) * RetuenValue)
+        Return (CType(StrAnalysis(0), Integer) * ReturnValue)
     End Function
     ''' <summary>
     ''' "stop" aborts every wait loop without an error dialog, because MeasureProc only reports
@@ -404,7 +404,7 @@ Public Class MainForm
     End Sub
     Private Sub PreMeasureProc(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs)
         If AutoProcLoopCounter = -2 Then
-            If EndTIme < Now Then
+            If EndTime < Now Then
                 AutoProcEnd()
                 Exit Sub
             End If
@@ -514,7 +514,7 @@ Public Class MainForm
             Case -1
                 ContinueFlag = True
             Case -2
-                ContinueFlag = EndTIme > Now
+                ContinueFlag = EndTime > Now
             Case Else
                 ' In count mode, EndLoopData = 3 gives three sends: after each one the counter
                 ' drops to 2, 1, then 0, and 0 stops the run.
@@ -686,9 +686,9 @@ Public Class MainForm
             Case 2
                 ' Received text is appended to CommInputData, which CommInWait scans, and it is
                 ' also shown in the monitor.
-                CommReciveBuffer = CType(CommPort.Input, String)
-                CommInputData = CommInputData & CommReciveBuffer
-                MonitorDisplay(CommReciveBuffer)
+                CommReceiveBuffer = CType(CommPort.Input, String)
+                CommInputData = CommInputData & CommReceiveBuffer
+                MonitorDisplay(CommReceiveBuffer)
             Case 6
             Case 1
             Case 8000
