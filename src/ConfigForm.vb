@@ -23,7 +23,7 @@ Public Class ConfigForm
         IntervalTimeAdjustLabel.Text = "自動発行間隔の設定値に加算されます。" & vbNewLine & "-500 ～ 0 まで可。"
         DateTimeSetLabel.Text = "※厳密な時間設定ではありません。" & vbNewLine & "　システム時計の設定は慎重に行って下さい。"
         Me.Show()
-        If RunMode <> 0 Then  ' 稼動モードが取得モード以外
+        If RunMode <> RunModeList.Ready Then  ' 稼動モードが取得モード以外
             TimeAdjustData.Enabled = False              '現在時刻の時間調整指定窓を無効にする
             IntervalTimeAdjustData.Enabled = False      '自動発行間隔の時間調整指定窓を無効にする
             SpeedSelect.Enabled = False                 '通信速度設定ボタンを無効
@@ -78,7 +78,7 @@ Public Class ConfigForm
 
         ' Outside acquisition mode the other inputs are disabled at load, so only the font size is
         ' saved, and only if it changed.
-        If RunMode <> 0 Then  ' 稼動モードが取得モード以外
+        If RunMode <> RunModeList.Ready Then  ' 稼動モードが取得モード以外
             '-- モニタ表示中なら文字サイズを更新する --
             If ConfigurationData.MonitorFontSize <> FontSizeData.Value Then
                 ConfigurationData.MonitorFontSize = CInt(FontSizeData.Value)

@@ -60,7 +60,7 @@ Public Class MainForm
             AppPath = AppPath + "\"
         End If
         '　設定ファイルのフルパス名を得る
-        ConfigurationFile = AppPath & "config.dat"
+        ConfigurationFile = AppPath & ConfigurationFileName
         '▲▼--------------------------------------------
         '多重起動防止
         ApplicationCheck = New Mutex(False, "MIROVAN-8200_QUAVONIX")
@@ -361,7 +361,6 @@ Public Class MainForm
     End Sub
     Private Function TimeStringToSec(ByRef TimeStr As String) As Integer
         Dim Str1 As String
-        Dim Str2 As String
         Dim TimeUnit As String
         Dim ReturnValue As Integer
         Dim StrAnalysis As String()
