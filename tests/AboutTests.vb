@@ -1,4 +1,4 @@
-' 仕事 7：このソフトウェアについて（AboutForm）
+' このソフトウェアについて（AboutForm）
 Public Class AboutTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' 仕事 5：自動発行／停止
+' 自動発行／停止
 Public Class AutoSendTests
 
     Private Shared ReadOnly Sequence() As String = {"PSW CHANGE_ME", "RUN60", "END"}

@@ -1,4 +1,4 @@
-' 仕事 8：終了（End で終わるので、プロセスが残した config.dat を読む）
+' 終了（End で終わるので、プロセスが残した config.dat を読む）
 Public Class ExitTests
 
     <Fact>

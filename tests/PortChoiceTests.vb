@@ -1,4 +1,4 @@
-' 仕事 2：ポート番号の選択（CommSelect / CommPortInit）
+' ポート番号の選択（CommSelect / CommPortInit）
 Public Class PortChoiceTests
 
     <Fact>

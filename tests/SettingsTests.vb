@@ -1,4 +1,4 @@
-' 仕事 6：環境設定（ConfigForm）
+' 環境設定（ConfigForm）
 Public Class SettingsTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' 仕事 4：単発発行
+' 単発発行
 Public Class SpotSendTests
 
     <Fact>

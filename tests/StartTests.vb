@@ -1,4 +1,4 @@
-' 仕事 1：起動（MainForm_Load）
+' 起動（MainForm_Load）
 Public Class StartTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' 仕事 3：監視窓の会話（KeyInProc、OnComm → SendData → MonitorDisplay）
+' 監視窓の会話（KeyInProc、OnComm → SendData → MonitorDisplay）
 Public Class TerminalTests
 
     <Fact>
