@@ -62,13 +62,13 @@ Module Module1
     ' ボーレートデータ
     Friend SpeedData() As String = {"   300", "   600", "  1200", "  2400", "  4800", "  9600", " 19200", " 38400", " 57600", "115200"}
 
-    '  partyデータ
+    ' parityデータ
     Friend ParityData() As String = {"None", "Even", " Odd", "Mark", "Space"}
 
     ' ByteSizeデータ
     Friend LengthData() As String = {"  4", "  5", "  6", "  7", "  8"}
 
-    ' Delimitterデータ
+    ' Delimiterデータ
     Friend DelimiterData() As String = {" CR", " LF", "CRLF"}
     Friend DelimiterDataReal() As String = {ControlChars.Cr, ControlChars.Lf, ControlChars.CrLf}
 
